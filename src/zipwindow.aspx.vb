@@ -29,12 +29,8 @@ Partial Class admin_passwords_zipwindow
         ' Kept in session so the report that client script starts can read the password.
         Session("ZipProtection") = Password.Text
 
-        Dim Javascript As String = ""
-
-        Javascript = "RunReport();"
-
         ' RunReport runs only after the password is stored in session.
-        ScriptManager.RegisterStartupScript(Me, Me.GetType, "JavaScript", Javascript.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType, "JavaScript", "RunReport();", True)
     End Sub
 
 End Class
